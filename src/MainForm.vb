@@ -234,11 +234,11 @@ Public Partial Class MainForm
         ' The registry path is only followed while each subkey exists. When it is missing, the
         ' dialog opens at its default folder.
         Dim windowsReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE")
-        If Array.IndexOf(windowsReg.GetSubKeyNames() , "Particle Systems") > -1 Then
+        If windowsReg.OpenSubKey("Particle Systems") IsNot Nothing Then
             windowsReg = windowsReg.OpenSubKey("Particle Systems")
-            If Array.IndexOf(windowsReg.GetSubKeyNames() , "Edge of Chaos") > -1 Then
+            If windowsReg.OpenSubKey("Edge of Chaos") IsNot Nothing Then
                 windowsReg = windowsReg.OpenSubKey("Edge of Chaos")
-                If Array.IndexOf(windowsReg.GetSubKeyNames() , "Settings") > -1 Then
+                If windowsReg.OpenSubKey("Settings") IsNot Nothing Then
                     windowsReg = windowsReg.OpenSubKey("Settings")
                     Dim s_path As String = CStr(windowsReg.GetValue("InstallPath",""))
                     If Not s_path = "" 'só se não for vazia
@@ -364,11 +364,11 @@ Public Partial Class MainForm
         Dim select_set as new SaveFileDialog
         select_set.Filter = "Key assignment (*.ini)|*.ini"
         Dim windowsReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE")
-        If Array.IndexOf(windowsReg.GetSubKeyNames() , "Particle Systems") > -1 Then
+        If windowsReg.OpenSubKey("Particle Systems") IsNot Nothing Then
             windowsReg = windowsReg.OpenSubKey("Particle Systems")
-            If Array.IndexOf(windowsReg.GetSubKeyNames() , "Edge of Chaos") > -1 Then
+            If windowsReg.OpenSubKey("Edge of Chaos") IsNot Nothing Then
                 windowsReg = windowsReg.OpenSubKey("Edge of Chaos")
-                If Array.IndexOf(windowsReg.GetSubKeyNames() , "Settings") > -1 Then
+                If windowsReg.OpenSubKey("Settings") IsNot Nothing Then
                     windowsReg = windowsReg.OpenSubKey("Settings")
                     Dim s_path As String = CStr(windowsReg.GetValue("InstallPath",""))
                     If Not s_path = "" 'só se não for vazia
@@ -383,7 +383,7 @@ Public Partial Class MainForm
             Dim keybinderFile as String= select_set.FileName
             ' The name key is the file name without folder, cut at the first dot: "my.keys.ini"
             ' gives "my".
-            Dim kbFileName as String= keybinderFile.Substring(keybinderFile.LastIndexOf("\")+1)
+            Dim kbFileName as String= keybinderFile.Substring(keybinderFile.LastIndexOfAny("\/".ToCharArray())+1)
             kbFileName = kbFileName.substring(0,kbFileName.IndexOf("."))
             Dim obj as new IniFile
             ' Properties is written first, separately from the groups, because the group lists
