@@ -38,14 +38,16 @@ Public Module Window
 	
 	''' <summary>
 	''' Shows the main window and answers its warning; warningOverWindow tells whether the window
-	''' was on screen when the warning came.
+	''' had loaded and was on screen when the warning came (Mono puts it on screen after Load).
 	''' </summary>
 	Public Function Start(Optional ByRef warningOverWindow As Boolean = False) As MainForm
 		Dim form As New MainForm
 		Dim answered As Boolean = False
+		Dim loaded As Boolean = False
 		Dim over As Boolean = False
+		AddHandler form.Load, Sub() loaded = True
 		WhenOpen("ATTENTION", Sub(f)
-			over = form.Visible
+			over = loaded And form.Visible
 			answered = True
 			f.Close()
 		End Sub)
