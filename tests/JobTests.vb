@@ -13,6 +13,15 @@ Public Class JobTests
 		"[fcGraphicsDeviceD3D.TakeScreenShot]", "Keyboard, F1", "Keyboard, F2", "Mouse, MouseXAxis", "Keyboard, F4", "Keyboard, P",
 		"[HUD.Log]", "Keyboard, P", "Joystick2, JoyButton5, inverse, SHIFT", "Keyboard, F2"}
 	
+	''' <summary>
+	''' Starts the main window and opens Lines in it.
+	''' </summary>
+	Public Shared Function Opened() As MainForm
+		Dim form As MainForm = Start()
+		Open(form, KeyFile(Lines))
+		Return form
+	End Function
+	
 	Shared ReadOnly Red As Color = Color.FromArgb(128, 255, 220, 220)
 	
 	<Fact>
@@ -40,8 +49,7 @@ Public Class JobTests
 	
 	<Fact>
 	Sub OpenKeepsListedSectionsInListOrder()
-		Using form As MainForm = Start()
-			Open(form, KeyFile(Lines))
+		Using form As MainForm = Opened()
 			Dim groups As ListViewGroupCollection = KeyList(form).Groups
 			Assert.Equal({"fcGraphicsDeviceD3D.TakeScreenShot", "SpaceFlight.Pause", "HUD.Log"}, groups.Cast(Of ListViewGroup).Select(Function(g) g.Header).ToArray())
 			Assert.Equal(5, groups(0).Items.Count)
@@ -52,8 +60,7 @@ Public Class JobTests
 	
 	<Fact>
 	Sub SaveWritesTheGroupsNamedAfterTheFile()
-		Using form As MainForm = Start()
-			Open(form, KeyFile(Lines))
+		Using form As MainForm = Opened()
 			Dim path As String = IO.Path.Combine(IO.Path.GetDirectoryName(KeyFile()), "my.keys.ini")
 			AnswerFile("Save As", "Save", path)
 			Click(form, "saveToolStripButton")
@@ -66,8 +73,7 @@ Public Class JobTests
 	
 	<Fact>
 	Sub EditingARowWritesTheNewBindingAndMarksItsDuplicate()
-		Using form As MainForm = Start()
-			Open(form, KeyFile(Lines))
+		Using form As MainForm = Opened()
 			Click(form, "toolStripButton1")
 			Dim list As ListView = KeyList(form)
 			Dim row As ListViewItem = list.Groups(1).Items(1)
@@ -92,8 +98,7 @@ Public Class JobTests
 	
 	<Fact>
 	Sub ToggleMarksDuplicatesAndClearsThem()
-		Using form As MainForm = Start()
-			Open(form, KeyFile(Lines))
+		Using form As MainForm = Opened()
 			Dim list As ListView = KeyList(form)
 			Dim pause As ListViewGroup = list.Groups(1)
 			Click(form, "toolStripButton1")
@@ -111,8 +116,7 @@ Public Class JobTests
 	
 	<Fact>
 	Sub JumpSelectsTheDuplicateInTheChosenGroup()
-		Using form As MainForm = Start()
-			Open(form, KeyFile(Lines))
+		Using form As MainForm = Opened()
 			Click(form, "toolStripButton1")
 			Dim list As ListView = KeyList(form)
 			Dim menu As ContextMenuStrip = list.ContextMenuStrip

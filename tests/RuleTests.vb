@@ -15,8 +15,7 @@ Public Class RuleTests
 	
 	<Fact>
 	Sub CancelledOpenKeepsTheLayout()
-		Using form As MainForm = Start()
-			Open(form, KeyFile(JobTests.Lines))
+		Using form As MainForm = JobTests.Opened()
 			AnswerFile("Open", "Open", Nothing)
 			Click(form, "openToolStripButton")
 			Assert.Equal(3, KeyList(form).Groups.Count)
