@@ -11,7 +11,7 @@ Public Partial Class KeyBinder
 	Sub KeyBinderLoad(sender As Object, e As EventArgs)
 		typeList.Items.AddRange("Keyboard,Mouse,Joystick1,Joystick2,Joystick3,Joystick4,Joystick5,Joystick6,Joystick7,Joystick8,Joystick9,Joystick10,Joystick11,Joystick12,Joystick13,Joystick14,Joystick15,Joystick16".Split(","c))
 		
-		bindingListTastatur.Items.AddRange("PageUp,PageDown,Home,End,Escape,F1,F2,F3,F4,F5,F6,F7,F8,F9,F10,F11,F12,Delete,Insert,NumPad0,NumPad1,NumPad3,NumPad4,NumPad5,NumPad6,NumPad7,NumPad8,NumPad9,NumPadPlus,NumPadMinus,NumPadStar,BackQuote,LeftShift,RightShift,LeftControl,RightControl,Pause,Return,Space,Tab,Rückschrittaste,Equals,Comma,Dot,A,B,C,D,E,F,G,H,I,J,K,L,M,N,O,P,Q,R,S,T,U,V,W,X,Y,Z,0,1,2,3,4,5,6,7,8,9".Split(","c))
+		bindingListTastatur.Items.AddRange("PageUp,PageDown,Home,End,Escape,F1,F2,F3,F4,F5,F6,F7,F8,F9,F10,F11,F12,Delete,Insert,NumPad0,NumPad1,NumPad2,NumPad3,NumPad4,NumPad5,NumPad6,NumPad7,NumPad8,NumPad9,NumPadPlus,NumPadMinus,NumPadStar,BackQuote,LeftShift,RightShift,LeftControl,RightControl,Pause,Return,Space,Tab,Rückschrittaste,Equals,Comma,Dot,A,B,C,D,E,F,G,H,I,J,K,L,M,N,O,P,Q,R,S,T,U,V,W,X,Y,Z,0,1,2,3,4,5,6,7,8,9".Split(","c))
 		
 		bindingListMaus.Items.AddRange("MouseXAxis,MouseYAxis,MouseZAxis,MouseAbsXAxis,MouseAbsYAxis,MouseAbsZAxis,Linksklick,Rechtsklick,Rädchenklick".Split(","c))
 		

@@ -29,7 +29,7 @@ Public Partial Class MainForm
 
         ' Clicks in the rightmost 410 pixels of the list, which is roughly the 400-wide duplicate
         ' column, jump to a duplicate. Clicks anywhere else open the binding editor.
-        If not (System.Windows.Forms.Cursor.Position.X - listView1.PointToScreen(listView1.Location).X) < ( listView1.Width-410) Then
+        If not (System.Windows.Forms.Cursor.Position.X - listView1.PointToScreen(Point.Empty).X) < ( listView1.Width-410) Then
             If listView1.FocusedItem.SubItems.Count> 1 Then
                 ' A comma means the binding is duplicated in more than one group, so the user
                 ' picks the target group from a menu.
@@ -46,8 +46,8 @@ Public Partial Class MainForm
                     Me.contextMenuStrip1.Enabled = true
                     
                     Dim pos As Point = System.Windows.Forms.Cursor.Position
-                    pos.X = pos.X - listView1.PointToScreen(listView1.Location).X
-                    pos.Y = pos.Y - listView1.PointToScreen(listView1.Location).Y
+                    pos.X = pos.X - listView1.PointToScreen(Point.Empty).X
+                    pos.Y = pos.Y - listView1.PointToScreen(Point.Empty).Y
                     
                     contextMenuStrip1.Show(listView1,pos)
                     
@@ -76,6 +76,7 @@ Public Partial Class MainForm
             Dim t As KeyBinder=New KeyBinder(listView1.FocusedItem)
             t.StartPosition=FormStartPosition.CenterParent
             t.ShowDialog
+            t.Dispose
             If toolStripButton1.Checked then
                 Dim itm as ListViewItem =Nothing
                 ' Old duplicate markers are stripped first. Otherwise the rescan would append the

@@ -60,6 +60,7 @@ Public Class RuleTests
 	
 	<Theory>
 	<InlineData("Keyboard, A, ctrl, Shift", "bindingListTastatur", "A", "SHIFT CTRL", "Keyboard, A, SHIFT, CTRL")>
+	<InlineData("Keyboard, NumPad2", "bindingListTastatur", "NumPad2", "", "Keyboard, NumPad2")>
 	<InlineData("Mouse, MouseXAxis", "bindingListMaus", "MouseXAxis", "", "Mouse, MouseXAxis")>
 	<InlineData("Joystick3, JoyButton2, inverse, ALT", "bindingListCOM", "JoyButton2", "ALT inverse", "Joystick3, JoyButton2, ALT, inverse")>
 	Sub KeyBinderRestoresTheRowAndAppliesIt(text As String, keyList As String, key As String, modifiers As String, applied As String)
