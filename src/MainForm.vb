@@ -13,7 +13,7 @@ Public Partial Class MainForm
     Public Sub ListView1SizeChanged(sender As Object, e As EventArgs)
         ' The first column takes the form width minus 430, and the second is fixed at 400. A form
         ' 830 wide gives 400 and 400.
-        Me.columnHeader1.Width=Math.Floor(Me.Width - 430)
+        Me.columnHeader1.Width=Me.Width - 430
         Me.columnHeader2.Width = 400
     End Sub
     Public Sub MainFormLoad(sender As Object, e As EventArgs)
@@ -98,16 +98,16 @@ Public Partial Class MainForm
                             ' Alpha 128 gives a pale red row.
                             listView1.Items(i).BackColor=Color.FromArgb(128,255,220,220)
                             If listView1.Items(i).SubItems.Count >1 Then
-                                listView1.Items(i).SubItems(1).Text +=", "&CStr(listView1.Items(ii).Group.Header)
+                                listView1.Items(i).SubItems(1).Text +=", "&listView1.Items(ii).Group.Header
                             Else
-                                listView1.Items(i).SubItems.Add(CStr(listView1.Items(ii).Group.Header))
+                                listView1.Items(i).SubItems.Add(listView1.Items(ii).Group.Header)
                             End If
                             
                             listView1.Items(ii).BackColor=Color.FromArgb(128,255,220,220)
                             If listView1.Items(ii).SubItems.Count >1 Then
-                                listView1.Items(ii).SubItems(1).Text +=", "&CStr(listView1.Items(i).Group.Header)
+                                listView1.Items(ii).SubItems(1).Text +=", "&listView1.Items(i).Group.Header
                             Else
-                                listView1.Items(ii).SubItems.Add(CStr(listView1.Items(i).Group.Header))
+                                listView1.Items(ii).SubItems.Add(listView1.Items(i).Group.Header)
                             End If
                         End If
                     Next
@@ -176,16 +176,16 @@ Public Partial Class MainForm
                     If listView1.Items(i).Text<>"< Not defined >" And listView1.Items(i).Text = listView1.Items(ii).Text  Then
                         listView1.Items(i).BackColor=Color.FromArgb(128,255,220,220)
                         If listView1.Items(i).SubItems.Count >1 Then
-                            listView1.Items(i).SubItems(1).Text +=", "&CStr(listView1.Items(ii).Group.Header)
+                            listView1.Items(i).SubItems(1).Text +=", "&listView1.Items(ii).Group.Header
                         Else
-                            listView1.Items(i).SubItems.Add(CStr(listView1.Items(ii).Group.Header))
+                            listView1.Items(i).SubItems.Add(listView1.Items(ii).Group.Header)
                         End If
                         
                         listView1.Items(ii).BackColor=Color.FromArgb(128,255,220,220)
                         If listView1.Items(ii).SubItems.Count >1 Then
-                            listView1.Items(ii).SubItems(1).Text +=", "&CStr(listView1.Items(i).Group.Header)
+                            listView1.Items(ii).SubItems(1).Text +=", "&listView1.Items(i).Group.Header
                         Else
-                            listView1.Items(ii).SubItems.Add(CStr(listView1.Items(i).Group.Header))
+                            listView1.Items(ii).SubItems.Add(listView1.Items(i).Group.Header)
                         End If
                     End If
                 Next
@@ -284,7 +284,7 @@ Public Partial Class MainForm
                                 If k.name.Trim.Length > 0 And not k.name.Trim.Substring(0,1) = ";" Then
                                     Dim item as New ListViewItem(PreOrdering(k.name.trim))
                                     ' Tag holds the row's position inside its group.
-                                    item.Tag = CInt(group.Items.Count)
+                                    item.Tag = group.Items.Count
                                     group.Items.Add(item)
                                     listView1.Items.Add(item)
                                 End If
@@ -296,7 +296,7 @@ Public Partial Class MainForm
                         while group.Items.Count< 4
                             dim item as New ListViewItem("< Not defined >")
                             item.ForeColor = Color.Gray
-                            item.Tag = CInt(group.Items.Count)
+                            item.Tag = group.Items.Count
                             group.Items.Add(item)
                             listView1.Items.Add(item)
                         End While
@@ -314,16 +314,16 @@ Public Partial Class MainForm
                         If listView1.Items(i).Text<>"< Not defined >" And listView1.Items(i).Text = listView1.Items(ii).Text  Then
                             listView1.Items(i).BackColor=Color.FromArgb(128,255,220,220)
                             If listView1.Items(i).SubItems.Count >1 Then
-                                listView1.Items(i).SubItems(1).Text +=", "&CStr(listView1.Items(ii).Group.Header)
+                                listView1.Items(i).SubItems(1).Text +=", "&listView1.Items(ii).Group.Header
                             Else
-                                listView1.Items(i).SubItems.Add(CStr(listView1.Items(ii).Group.Header))
+                                listView1.Items(i).SubItems.Add(listView1.Items(ii).Group.Header)
                             End If
                             
                             listView1.Items(ii).BackColor=Color.FromArgb(128,255,220,220)
                             If listView1.Items(ii).SubItems.Count >1 Then
-                                listView1.Items(ii).SubItems(1).Text +=", "&CStr(listView1.Items(i).Group.Header)
+                                listView1.Items(ii).SubItems(1).Text +=", "&listView1.Items(i).Group.Header
                             Else
-                                listView1.Items(ii).SubItems.Add(CStr(listView1.Items(i).Group.Header))
+                                listView1.Items(ii).SubItems.Add(listView1.Items(i).Group.Header)
                             End If
                         End If
                     Next
@@ -351,7 +351,7 @@ Public Partial Class MainForm
                 While group.Items.Count< 4
                     dim item as New ListViewItem("< Not defined >")
                     item.ForeColor = Color.Gray
-                    item.Tag = CInt(group.Items.Count)
+                    item.Tag = group.Items.Count
                     group.Items.Add(item)
                     listView1.Items.Add(item)
                 End While
