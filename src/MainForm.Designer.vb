@@ -149,7 +149,7 @@ Partial Class MainForm
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "MainForm"
         Me.Text = "Independence War 2: Edge of Chaos - optimized keybinder (BETA!!!)"
-        AddHandler Me.Shown, AddressOf Me.MainFormLoad
+        AddHandler Me.Shown, AddressOf Me.MainFormShown
         Me.toolStrip1.ResumeLayout(false)
         Me.toolStrip1.PerformLayout
         Me.ResumeLayout(false)

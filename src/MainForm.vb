@@ -16,7 +16,7 @@ Public Partial Class MainForm
         Me.columnHeader1.Width=Me.Width - 430
         Me.columnHeader2.Width = 400
     End Sub
-    Public Sub MainFormLoad(sender As Object, e As EventArgs)
+    Public Sub MainFormShown(sender As Object, e As EventArgs)
         ' The form is shown and painted before the modal warning so the warning appears over it.
         Me.Show
         Me.Focus
