@@ -208,21 +208,21 @@ Public Partial Class MainForm
        	' "Keyboard,A,CTRL,SHIFT", and ends as "Keyboard, A, SHIFT, CTRL".
        	r=c(0).Trim & ", " & c(1).Trim
         
-        dim b as boolean=false
-        dim p as boolean=false
-        dim a as boolean=false
-        dim i as boolean=false
+        dim hasShift as boolean=false
+        dim hasCtrl as boolean=false
+        dim hasAlt as boolean=false
+        dim hasInverse as boolean=false
         if c.Length > 2 Then
             For ii As Integer = 2 To c.Length - 1
-                If c(ii).Trim = "SHIFT" Then b = true
-                If c(ii).Trim = "CTRL" Then p = true
-                If c(ii).Trim = "ALT" Then a = true
-                If c(ii).Trim = "inverse" Then i = true
+                If c(ii).Trim = "SHIFT" Then hasShift = true
+                If c(ii).Trim = "CTRL" Then hasCtrl = true
+                If c(ii).Trim = "ALT" Then hasAlt = true
+                If c(ii).Trim = "inverse" Then hasInverse = true
             Next
-            If b Then r += ", SHIFT"
-            If p Then r += ", CTRL"
-            If a Then r += ", ALT"
-            If i Then r += ", inverse"
+            If hasShift Then r += ", SHIFT"
+            If hasCtrl Then r += ", CTRL"
+            If hasAlt Then r += ", ALT"
+            If hasInverse Then r += ", inverse"
         End If
         
         
