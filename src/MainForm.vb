@@ -40,8 +40,7 @@ Public Partial Class MainForm
                     clearUpCTM
                     contextMenustrip1.Items.Clear
                     For Each action in actions
-                        Dim itm As ToolStripButton=New ToolStripButton(action.Trim)
-                        contextMenuStrip1.Items.Add(itm)
+                        contextMenuStrip1.Items.Add(New ToolStripButton(action.Trim))
                     Next
                     Me.contextMenuStrip1.Enabled = true
                     
@@ -255,9 +254,8 @@ Public Partial Class MainForm
         If select_set.ShowDialog()=Windows.Forms.DialogResult.OK Then
             listView1.Items.Clear
             listView1.Groups.Clear
-            Dim keybinderFile as String= select_set.FileName
             Dim obj as new IniFile
-            obj.Load(keybinderFile, False)
+            obj.Load(select_set.FileName, False)
             Dim section as string =""
             
             ' This list sets which sections become groups and in what order. Sections in the file
@@ -394,8 +392,7 @@ Public Partial Class MainForm
             rootaddedSection.AddKey("")
             Dim group as ListViewGroup =Nothing
             For Each group In listView1.Groups
-                Dim section as String=group.Header
-                Dim addedSection as IniFile.IniSection = obj.AddSection(section)
+                Dim addedSection as IniFile.IniSection = obj.AddSection(group.Header)
                 Dim itm as ListViewItem =Nothing
                 For Each itm In group.Items
                     ' Placeholders are written as empty keys so each group keeps its row count.
