@@ -72,10 +72,10 @@ Public Partial Class MainForm
         Else
             ' The editor works on the focused item. Duplicates are recomputed only after the
             ' dialog closes and only while the toggle is on.
-            Dim t As KeyBinder=New KeyBinder(listView1.FocusedItem)
-            t.StartPosition=FormStartPosition.CenterParent
-            t.ShowDialog
-            t.Dispose
+            Dim binder As KeyBinder=New KeyBinder(listView1.FocusedItem)
+            binder.StartPosition=FormStartPosition.CenterParent
+            binder.ShowDialog
+            binder.Dispose
             If toolStripButton1.Checked then
                 Dim itm as ListViewItem =Nothing
                 ' Old duplicate markers are stripped first. Otherwise the rescan would append the
@@ -229,8 +229,8 @@ Public Partial Class MainForm
     End Function
     
     Public Sub OpenToolStripButtonClick(sender As Object, e As EventArgs)
-        Dim select_set as new OpenFileDialog
-        select_set.Filter = "Key assignment (*.ini)|*.ini|All files (*.*)|*.*"
+        Dim fileDialog as new OpenFileDialog
+        fileDialog.Filter = "Key assignment (*.ini)|*.ini|All files (*.*)|*.*"
         ' The registry path is only followed while each subkey exists. When it is missing, the
         ' dialog opens at its default folder.
         Dim windowsReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE")
@@ -244,30 +244,30 @@ Public Partial Class MainForm
                     If Not s_path = "" 'só se não for vazia
                         ' Key files are kept in the configs folder under the install path.
                         s_path+=("\configs\")
-                        select_set.InitialDirectory = s_path
+                        fileDialog.InitialDirectory = s_path
                     End If
                 End If			
             End If
         End If
 
         ' The list is only cleared once a file is chosen, so cancelling keeps the current layout.
-        If select_set.ShowDialog()=Windows.Forms.DialogResult.OK Then
+        If fileDialog.ShowDialog()=Windows.Forms.DialogResult.OK Then
             listView1.Items.Clear
             listView1.Groups.Clear
-            Dim obj as new IniFile
-            obj.Load(select_set.FileName, False)
+            Dim keyFile as new IniFile
+            keyFile.Load(fileDialog.FileName, False)
             Dim section as string =""
             
             ' This list sets which sections become groups and in what order. Sections in the file
             ' but not listed are never shown, and so are not written back on save. It must match
             ' the list in NewToolStripButtonClick.
-            Dim ss as String = "Properties,fcGraphicsDeviceD3D.TakeScreenShot,SpaceFlight.Pause,SpaceFlight.PDA,Options.Leave,GUI.ControlFocusLeft,GUI.ControlFocusUp,GUI.ControlFocusRight,GUI.ControlFocusDown,GUI.ControlFocusCancel,GUI.ControlFocusSelect,GUI.HTMLBack,icPlayerPilot.Yaw,icPlayerPilot.Pitch,icPlayerPilot.Roll,icPlayerPilot.RollYawToggleHold,icPlayerPilot.Throttle,icPlayerPilot.ThrottleDelta,icPlayerPilot.LateralX,icPlayerPilot.LateralY,icPlayerPilot.LateralZ,icPlayerPilot.FreeHold,icPlayerPilot.FreeToggle,icPlayerPilot.CurrentWeaponFire,icPlayerPilot.LDSIQuickFire,icPlayerPilot.ToggleAimAssist,icPlayerPilot.ToggleZoom,icPlayerPilot.ToggleWeaponLinkingMode,icPlayerPilot.ToggleLDS,icPlayerPilot.Undock,icPlayerPilot.CycleContactUp,icPlayerPilot.CycleContactDown,icPlayerPilot.CycleContactTop,icPlayerPilot.CycleContactBottom,icPlayerPilot.TargetNearestEnemy,icPlayerPilot.TargetNearestShipToDirection,icPlayerPilot.TargetLastAggressor,icPlayerPilot.SubTarget,icPlayerPilot.CycleEnemy,icPlayerPilot.CycleCritical,icPlayerPilot.NextWeapon,icPlayerPilot.NextPrimaryWeapon,icPlayerPilot.NextSecondaryWeapon,icPlayerPilot.PowerToOffensive,icPlayerPilot.PowerToDefensive,icPlayerPilot.PowerToDrive,icPlayerPilot.BalancePower,icPlayerPilot.AutopilotOff,icPlayerPilot.AutopilotApproach,icPlayerPilot.AutopilotFormate,icPlayerPilot.AutopilotDock,icPlayerPilot.AutopilotMatchVelocity,icPlayerPilot.RemotePilot,icDirector.InternalCamera,icDirector.TacticalCamera,icDirector.ExternalCamera,icDirector.DropCamera,icDirector.AutoMode,icDirector.Pan,icDirector.Tilt,icDirector.Roll,icDirector.Zoom,icDirector.ZoomToFit,icDirector.MouseDeltaPan,icDirector.MouseDeltaTilt,icDirector.MouseDeltaZoom,icDirector.MouseRollModifier,icDirector.MouseZoomModifier,icDirector.Skip,Game.PauseSimulation,Game.MovieSkip,HUD.MenuLeft,HUD.MenuRight,HUD.MenuUp,HUD.MenuDown,HUD.MenuSelect,HUD.MenuCancel,HUD.Objectives,HUD.Starmap,HUD.Log,HUD.Engineering,HUD.Statistics,icComms.PrevResponse,icComms.NextResponse,icComms.SayResponse,icComms.SkipPhrase,PointerX,PointerY,PointerZ,PointerButton1,PointerButton2,PointerButton3,ScriptKeys.StartJafsScript,ScriptKeys.SkipCutscene,ScriptKeys.WingmenReportStatus,ScriptKeys.WingmenDefendPlayer,ScriptKeys.WingmenAttackTarget,ScriptKeys.WingmenDefendTarget,ScriptKeys.WingmenDockToTarget,ScriptKeys.WingmenHalt,ScriptKeys.TFighterAttachDetach,ScriptKeys.TFighterCeaseFire,ScriptKeys.TFighterAttackTarget,ScriptKeys.TFighterFireAtWill,ScriptKeys.NextPlayerShip,ScriptKeys.PreviousPlayerShip,Multiplayer.Score,ScriptKeys.MultiplayerSay,ScriptKeys.MultiplayerTeamSay,ScriptKeys.MultiplayerAutoTaunt1,ScriptKeys.MultiplayerAutoTaunt2,ScriptKeys.MultiplayerAutoTaunt3,ScriptKeys.MultiplayerAutoTaunt4"
-            for Each section in ss.Split(","c)
+            Dim sectionList as String = "Properties,fcGraphicsDeviceD3D.TakeScreenShot,SpaceFlight.Pause,SpaceFlight.PDA,Options.Leave,GUI.ControlFocusLeft,GUI.ControlFocusUp,GUI.ControlFocusRight,GUI.ControlFocusDown,GUI.ControlFocusCancel,GUI.ControlFocusSelect,GUI.HTMLBack,icPlayerPilot.Yaw,icPlayerPilot.Pitch,icPlayerPilot.Roll,icPlayerPilot.RollYawToggleHold,icPlayerPilot.Throttle,icPlayerPilot.ThrottleDelta,icPlayerPilot.LateralX,icPlayerPilot.LateralY,icPlayerPilot.LateralZ,icPlayerPilot.FreeHold,icPlayerPilot.FreeToggle,icPlayerPilot.CurrentWeaponFire,icPlayerPilot.LDSIQuickFire,icPlayerPilot.ToggleAimAssist,icPlayerPilot.ToggleZoom,icPlayerPilot.ToggleWeaponLinkingMode,icPlayerPilot.ToggleLDS,icPlayerPilot.Undock,icPlayerPilot.CycleContactUp,icPlayerPilot.CycleContactDown,icPlayerPilot.CycleContactTop,icPlayerPilot.CycleContactBottom,icPlayerPilot.TargetNearestEnemy,icPlayerPilot.TargetNearestShipToDirection,icPlayerPilot.TargetLastAggressor,icPlayerPilot.SubTarget,icPlayerPilot.CycleEnemy,icPlayerPilot.CycleCritical,icPlayerPilot.NextWeapon,icPlayerPilot.NextPrimaryWeapon,icPlayerPilot.NextSecondaryWeapon,icPlayerPilot.PowerToOffensive,icPlayerPilot.PowerToDefensive,icPlayerPilot.PowerToDrive,icPlayerPilot.BalancePower,icPlayerPilot.AutopilotOff,icPlayerPilot.AutopilotApproach,icPlayerPilot.AutopilotFormate,icPlayerPilot.AutopilotDock,icPlayerPilot.AutopilotMatchVelocity,icPlayerPilot.RemotePilot,icDirector.InternalCamera,icDirector.TacticalCamera,icDirector.ExternalCamera,icDirector.DropCamera,icDirector.AutoMode,icDirector.Pan,icDirector.Tilt,icDirector.Roll,icDirector.Zoom,icDirector.ZoomToFit,icDirector.MouseDeltaPan,icDirector.MouseDeltaTilt,icDirector.MouseDeltaZoom,icDirector.MouseRollModifier,icDirector.MouseZoomModifier,icDirector.Skip,Game.PauseSimulation,Game.MovieSkip,HUD.MenuLeft,HUD.MenuRight,HUD.MenuUp,HUD.MenuDown,HUD.MenuSelect,HUD.MenuCancel,HUD.Objectives,HUD.Starmap,HUD.Log,HUD.Engineering,HUD.Statistics,icComms.PrevResponse,icComms.NextResponse,icComms.SayResponse,icComms.SkipPhrase,PointerX,PointerY,PointerZ,PointerButton1,PointerButton2,PointerButton3,ScriptKeys.StartJafsScript,ScriptKeys.SkipCutscene,ScriptKeys.WingmenReportStatus,ScriptKeys.WingmenDefendPlayer,ScriptKeys.WingmenAttackTarget,ScriptKeys.WingmenDefendTarget,ScriptKeys.WingmenDockToTarget,ScriptKeys.WingmenHalt,ScriptKeys.TFighterAttachDetach,ScriptKeys.TFighterCeaseFire,ScriptKeys.TFighterAttackTarget,ScriptKeys.TFighterFireAtWill,ScriptKeys.NextPlayerShip,ScriptKeys.PreviousPlayerShip,Multiplayer.Score,ScriptKeys.MultiplayerSay,ScriptKeys.MultiplayerTeamSay,ScriptKeys.MultiplayerAutoTaunt1,ScriptKeys.MultiplayerAutoTaunt2,ScriptKeys.MultiplayerAutoTaunt3,ScriptKeys.MultiplayerAutoTaunt4"
+            for Each section in sectionList.Split(","c)
                 If Section.Trim <> "Properties" Then
                     Dim theSection as IniFile.IniSection =Nothing
                     ' A section GetSection cannot supply is skipped and gets no group.
                     Try
-                        theSection = obj.GetSection(section.Trim)
+                        theSection = keyFile.GetSection(section.Trim)
                     Catch
                     End Try
                     If not theSection is Nothing Then
@@ -335,11 +335,11 @@ Public Partial Class MainForm
     ''' </summary>
     Public Sub NewToolStripButtonClick(sender As Object, e As EventArgs)
         
-        Dim ss as String = "Properties,fcGraphicsDeviceD3D.TakeScreenShot,SpaceFlight.Pause,SpaceFlight.PDA,Options.Leave,GUI.ControlFocusLeft,GUI.ControlFocusUp,GUI.ControlFocusRight,GUI.ControlFocusDown,GUI.ControlFocusCancel,GUI.ControlFocusSelect,GUI.HTMLBack,icPlayerPilot.Yaw,icPlayerPilot.Pitch,icPlayerPilot.Roll,icPlayerPilot.RollYawToggleHold,icPlayerPilot.Throttle,icPlayerPilot.ThrottleDelta,icPlayerPilot.LateralX,icPlayerPilot.LateralY,icPlayerPilot.LateralZ,icPlayerPilot.FreeHold,icPlayerPilot.FreeToggle,icPlayerPilot.CurrentWeaponFire,icPlayerPilot.LDSIQuickFire,icPlayerPilot.ToggleAimAssist,icPlayerPilot.ToggleZoom,icPlayerPilot.ToggleWeaponLinkingMode,icPlayerPilot.ToggleLDS,icPlayerPilot.Undock,icPlayerPilot.CycleContactUp,icPlayerPilot.CycleContactDown,icPlayerPilot.CycleContactTop,icPlayerPilot.CycleContactBottom,icPlayerPilot.TargetNearestEnemy,icPlayerPilot.TargetNearestShipToDirection,icPlayerPilot.TargetLastAggressor,icPlayerPilot.SubTarget,icPlayerPilot.CycleEnemy,icPlayerPilot.CycleCritical,icPlayerPilot.NextWeapon,icPlayerPilot.NextPrimaryWeapon,icPlayerPilot.NextSecondaryWeapon,icPlayerPilot.PowerToOffensive,icPlayerPilot.PowerToDefensive,icPlayerPilot.PowerToDrive,icPlayerPilot.BalancePower,icPlayerPilot.AutopilotOff,icPlayerPilot.AutopilotApproach,icPlayerPilot.AutopilotFormate,icPlayerPilot.AutopilotDock,icPlayerPilot.AutopilotMatchVelocity,icPlayerPilot.RemotePilot,icDirector.InternalCamera,icDirector.TacticalCamera,icDirector.ExternalCamera,icDirector.DropCamera,icDirector.AutoMode,icDirector.Pan,icDirector.Tilt,icDirector.Roll,icDirector.Zoom,icDirector.ZoomToFit,icDirector.MouseDeltaPan,icDirector.MouseDeltaTilt,icDirector.MouseDeltaZoom,icDirector.MouseRollModifier,icDirector.MouseZoomModifier,icDirector.Skip,Game.PauseSimulation,Game.MovieSkip,HUD.MenuLeft,HUD.MenuRight,HUD.MenuUp,HUD.MenuDown,HUD.MenuSelect,HUD.MenuCancel,HUD.Objectives,HUD.Starmap,HUD.Log,HUD.Engineering,HUD.Statistics,icComms.PrevResponse,icComms.NextResponse,icComms.SayResponse,icComms.SkipPhrase,PointerX,PointerY,PointerZ,PointerButton1,PointerButton2,PointerButton3,ScriptKeys.StartJafsScript,ScriptKeys.SkipCutscene,ScriptKeys.WingmenReportStatus,ScriptKeys.WingmenDefendPlayer,ScriptKeys.WingmenAttackTarget,ScriptKeys.WingmenDefendTarget,ScriptKeys.WingmenDockToTarget,ScriptKeys.WingmenHalt,ScriptKeys.TFighterAttachDetach,ScriptKeys.TFighterCeaseFire,ScriptKeys.TFighterAttackTarget,ScriptKeys.TFighterFireAtWill,ScriptKeys.NextPlayerShip,ScriptKeys.PreviousPlayerShip,Multiplayer.Score,ScriptKeys.MultiplayerSay,ScriptKeys.MultiplayerTeamSay,ScriptKeys.MultiplayerAutoTaunt1,ScriptKeys.MultiplayerAutoTaunt2,ScriptKeys.MultiplayerAutoTaunt3,ScriptKeys.MultiplayerAutoTaunt4"
+        Dim sectionList as String = "Properties,fcGraphicsDeviceD3D.TakeScreenShot,SpaceFlight.Pause,SpaceFlight.PDA,Options.Leave,GUI.ControlFocusLeft,GUI.ControlFocusUp,GUI.ControlFocusRight,GUI.ControlFocusDown,GUI.ControlFocusCancel,GUI.ControlFocusSelect,GUI.HTMLBack,icPlayerPilot.Yaw,icPlayerPilot.Pitch,icPlayerPilot.Roll,icPlayerPilot.RollYawToggleHold,icPlayerPilot.Throttle,icPlayerPilot.ThrottleDelta,icPlayerPilot.LateralX,icPlayerPilot.LateralY,icPlayerPilot.LateralZ,icPlayerPilot.FreeHold,icPlayerPilot.FreeToggle,icPlayerPilot.CurrentWeaponFire,icPlayerPilot.LDSIQuickFire,icPlayerPilot.ToggleAimAssist,icPlayerPilot.ToggleZoom,icPlayerPilot.ToggleWeaponLinkingMode,icPlayerPilot.ToggleLDS,icPlayerPilot.Undock,icPlayerPilot.CycleContactUp,icPlayerPilot.CycleContactDown,icPlayerPilot.CycleContactTop,icPlayerPilot.CycleContactBottom,icPlayerPilot.TargetNearestEnemy,icPlayerPilot.TargetNearestShipToDirection,icPlayerPilot.TargetLastAggressor,icPlayerPilot.SubTarget,icPlayerPilot.CycleEnemy,icPlayerPilot.CycleCritical,icPlayerPilot.NextWeapon,icPlayerPilot.NextPrimaryWeapon,icPlayerPilot.NextSecondaryWeapon,icPlayerPilot.PowerToOffensive,icPlayerPilot.PowerToDefensive,icPlayerPilot.PowerToDrive,icPlayerPilot.BalancePower,icPlayerPilot.AutopilotOff,icPlayerPilot.AutopilotApproach,icPlayerPilot.AutopilotFormate,icPlayerPilot.AutopilotDock,icPlayerPilot.AutopilotMatchVelocity,icPlayerPilot.RemotePilot,icDirector.InternalCamera,icDirector.TacticalCamera,icDirector.ExternalCamera,icDirector.DropCamera,icDirector.AutoMode,icDirector.Pan,icDirector.Tilt,icDirector.Roll,icDirector.Zoom,icDirector.ZoomToFit,icDirector.MouseDeltaPan,icDirector.MouseDeltaTilt,icDirector.MouseDeltaZoom,icDirector.MouseRollModifier,icDirector.MouseZoomModifier,icDirector.Skip,Game.PauseSimulation,Game.MovieSkip,HUD.MenuLeft,HUD.MenuRight,HUD.MenuUp,HUD.MenuDown,HUD.MenuSelect,HUD.MenuCancel,HUD.Objectives,HUD.Starmap,HUD.Log,HUD.Engineering,HUD.Statistics,icComms.PrevResponse,icComms.NextResponse,icComms.SayResponse,icComms.SkipPhrase,PointerX,PointerY,PointerZ,PointerButton1,PointerButton2,PointerButton3,ScriptKeys.StartJafsScript,ScriptKeys.SkipCutscene,ScriptKeys.WingmenReportStatus,ScriptKeys.WingmenDefendPlayer,ScriptKeys.WingmenAttackTarget,ScriptKeys.WingmenDefendTarget,ScriptKeys.WingmenDockToTarget,ScriptKeys.WingmenHalt,ScriptKeys.TFighterAttachDetach,ScriptKeys.TFighterCeaseFire,ScriptKeys.TFighterAttackTarget,ScriptKeys.TFighterFireAtWill,ScriptKeys.NextPlayerShip,ScriptKeys.PreviousPlayerShip,Multiplayer.Score,ScriptKeys.MultiplayerSay,ScriptKeys.MultiplayerTeamSay,ScriptKeys.MultiplayerAutoTaunt1,ScriptKeys.MultiplayerAutoTaunt2,ScriptKeys.MultiplayerAutoTaunt3,ScriptKeys.MultiplayerAutoTaunt4"
         listView1.Items.Clear
         listView1.Groups.Clear
         Dim section as string =""
-        For Each section In ss.Split(","c)
+        For Each section In sectionList.Split(","c)
             ' add a new group
             If not section.Trim = "Properties" Then
                 Dim group As New ListViewGroup(section.Trim)
@@ -360,8 +360,8 @@ Public Partial Class MainForm
     End Sub
     
     Public Sub SaveToolStripButtonClick(sender As Object, e As EventArgs)
-        Dim select_set as new SaveFileDialog
-        select_set.Filter = "Key assignment (*.ini)|*.ini"
+        Dim fileDialog as new SaveFileDialog
+        fileDialog.Filter = "Key assignment (*.ini)|*.ini"
         Dim windowsReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE")
         If windowsReg.OpenSubKey("Particle Systems") IsNot Nothing Then
             windowsReg = windowsReg.OpenSubKey("Particle Systems")
@@ -372,27 +372,27 @@ Public Partial Class MainForm
                     Dim s_path As String = CStr(windowsReg.GetValue("InstallPath",""))
                     If Not s_path = "" 'só se não for vazia
                         s_path+=("\configs\")
-                        select_set.InitialDirectory = s_path
+                        fileDialog.InitialDirectory = s_path
                     End If
                 End If			
             End If
         End If
 
-        If select_set.ShowDialog()=Windows.Forms.DialogResult.OK Then
-            Dim keybinderFile as String= select_set.FileName
+        If fileDialog.ShowDialog()=Windows.Forms.DialogResult.OK Then
+            Dim keybinderFile as String= fileDialog.FileName
             ' The name key is the file name without folder, cut at the first dot: "my.keys.ini"
             ' gives "my".
             Dim kbFileName as String= keybinderFile.Substring(keybinderFile.LastIndexOfAny("\/".ToCharArray())+1)
             kbFileName = kbFileName.substring(0,kbFileName.IndexOf("."))
-            Dim obj as new IniFile
+            Dim keyFile as new IniFile
             ' Properties is written first, separately from the groups, because the group lists
             ' skip it.
-            Dim rootaddedSection as IniFile.IniSection = obj.AddSection("Properties")
+            Dim rootaddedSection as IniFile.IniSection = keyFile.AddSection("Properties")
             rootaddedSection.AddKey("name").Value=kbFileName
             rootaddedSection.AddKey("")
             Dim group as ListViewGroup =Nothing
             For Each group In listView1.Groups
-                Dim addedSection as IniFile.IniSection = obj.AddSection(group.Header)
+                Dim addedSection as IniFile.IniSection = keyFile.AddSection(group.Header)
                 Dim itm as ListViewItem =Nothing
                 For Each itm In group.Items
                     ' Placeholders are written as empty keys so each group keeps its row count.
@@ -405,7 +405,7 @@ Public Partial Class MainForm
                 ' Each section ends with one extra empty key.
                 addedSection.AddKey("")
             Next
-            obj.Save(keybinderFile)
+            keyFile.Save(keybinderFile)
         End If
     End Sub
 End Class
