@@ -1,10 +1,10 @@
 Public Partial Class KeyBinder
-	Friend r As ListViewItem = Nothing
+	Friend row As ListViewItem = Nothing
 	
 	Public newText As String = ""
 	
 	Public Sub New(ByRef lvi As ListViewItem)
-		r = lvi
+		row = lvi
 		InitializeComponent()
 	End Sub
 	
@@ -50,13 +50,13 @@ Public Partial Class KeyBinder
 			If checkBox4.Checked Then
 				newText &= ", inverse"
 			End If
-			r.ForeColor = System.Drawing.Color.Black
+			row.ForeColor = System.Drawing.Color.Black
 		Else
 			' RESET compares against this exact string, so both must stay the same.
 			newText = "< Not defined >"
-			r.ForeColor = System.Drawing.Color.Gray
+			row.ForeColor = System.Drawing.Color.Gray
 		End If
-		r.Text = newText
+		row.Text = newText
 		
 		Me.Close()
 	End Sub
@@ -86,8 +86,8 @@ Public Partial Class KeyBinder
 		
 		' Any entry text other than "< Not defined >" must hold at least a device and a key
 		' separated by a comma, as Apply writes it.
-		If Not (r.Text = "< Not defined >") Then
-			Dim bindingListParts As String() = r.Text.Split(","c)
+		If Not (row.Text = "< Not defined >") Then
+			Dim bindingListParts As String() = row.Text.Split(","c)
 		
 			For i As Integer = 0 To bindingListParts.Length - 1
 				bindingListParts(i) = bindingListParts(i).Trim()
@@ -145,9 +145,9 @@ Public Partial Class KeyBinder
 		checkBox2.Checked = False
 		checkBox3.Checked = False
 		checkBox4.Checked = False
-		groupName.Text = r.Group.Header
+		groupName.Text = row.Group.Header
 		' Tag holds a zero-based index, so Tag 0 shows "Binding 1".
-		bindingNumber.Text = "Binding " & (CInt(r.Tag) + 1)
+		bindingNumber.Text = "Binding " & (CInt(row.Tag) + 1)
 	End Sub
 	
 	Sub TypeListTextUpdate(sender As Object, e As EventArgs)
